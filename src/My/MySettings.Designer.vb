@@ -45,3 +45,16 @@ Namespace My
         End Property
     End Class
 End Namespace
+
+Namespace My
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+
+        Friend ReadOnly Property Settings() As Global.PON功率计配置助手.My.MySettings
+            Get
+                Return Global.PON功率计配置助手.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
