@@ -11,14 +11,16 @@ Module SLN_G
     ''' </summary>
     Sub GetComList()
         Dim valueStringList() As String
-        Dim searcher As Management.ManagementObjectSearcher
+        Dim searcher As Management.ManagementObjectSearcher = Nothing
+        Dim devices As ManagementObjectCollection = Nothing
         Dim searcher1 As ManagementObject
         Dim valueString As String             '设置-->设备管理-->端口-->'Com Com1 Usb等'
         Try
             ' 通过指定查询字符串创建ManagementObjectSearcher对象
             searcher = New ManagementObjectSearcher("SELECT * FROM Win32_PnPEntity  WHERE Name LIKE '%COM%'")
+            devices = searcher.Get()
             ' 遍历所有符合条件的串口设备
-            For Each searcher1 In searcher.Get()
+            For Each searcher1 In devices
                 ''USB-SERIAL CH340
                 If (searcher1("Name").ToString.Contains("USB-SERIAL CH340") Or searcher1("Name").ToString.Contains("Port")) Then
                     valueStringList = Split(searcher1("Name").ToString, "COM", , CompareMethod.Binary)
@@ -44,6 +46,9 @@ Module SLN_G
             FrmMain.Button1.ForeColor = System.Drawing.Color.Gray
             FrmMain.Label12.Text = ""
             SLN_Con_Flg = False
+        Finally
+            If devices IsNot Nothing Then devices.Dispose()
+            If searcher IsNot Nothing Then searcher.Dispose()
         End Try
     End Sub
     ' CRC循环冗余校验

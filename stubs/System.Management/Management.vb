@@ -5,6 +5,7 @@ Imports System.IO
 Imports System.Text.RegularExpressions
 
 Public Class ManagementObjectSearcher
+    Inherits ComponentModel.Component
     Private ReadOnly queryString As String
 
     Public Sub New(queryString As String)
@@ -12,15 +13,24 @@ Public Class ManagementObjectSearcher
     End Sub
 
     ''' <summary>The devices whose Name fits the query's LIKE pattern: % stands for any text, case is ignored.</summary>
-    Public Function [Get]() As List(Of ManagementObject)
+    Public Function [Get]() As ManagementObjectCollection
         Dim pattern = Regex.Match(queryString, "LIKE\s+'([^']*)'", RegexOptions.IgnoreCase).Groups(1).Value
         Dim nameLike As New Regex("^" & Regex.Escape(pattern).Replace("%", ".*") & "$", RegexOptions.IgnoreCase)
-        Dim devices As New List(Of ManagementObject)
+        Dim devices As New ManagementObjectCollection
         For Each name In File.ReadAllLines(Environment.GetEnvironmentVariable("PNP_DEVICES"))
             If nameLike.IsMatch(name) Then devices.Add(New ManagementObject(name))
         Next
         Return devices
     End Function
+End Class
+
+Public Class ManagementObjectCollection
+    Inherits List(Of ManagementObject)
+    Implements IDisposable
+
+    ''' <summary>A device list read from a file holds nothing to release.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
 End Class
 
 Public Class ManagementObject
