@@ -13,17 +13,17 @@ Module SLN_G
         Dim valueStringList() As String
         Dim searcher As Management.ManagementObjectSearcher = Nothing
         Dim devices As ManagementObjectCollection = Nothing
-        Dim searcher1 As ManagementObject
+        Dim device As ManagementObject
         Dim valueString As String             '设置-->设备管理-->端口-->'Com Com1 Usb等'
         Try
             ' 通过指定查询字符串创建ManagementObjectSearcher对象
             searcher = New ManagementObjectSearcher("SELECT * FROM Win32_PnPEntity  WHERE Name LIKE '%COM%'")
             devices = searcher.Get()
             ' 遍历所有符合条件的串口设备
-            For Each searcher1 In devices
+            For Each device In devices
                 ''USB-SERIAL CH340
-                If (searcher1("Name").ToString.Contains("USB-SERIAL CH340") Or searcher1("Name").ToString.Contains("Port")) Then
-                    valueStringList = Split(searcher1("Name").ToString, "COM", , CompareMethod.Binary)
+                If (device("Name").ToString.Contains("USB-SERIAL CH340") Or device("Name").ToString.Contains("Port")) Then
+                    valueStringList = Split(device("Name").ToString, "COM", , CompareMethod.Binary)
                     ' Takes the text after the last "COM" up to ")": "USB-SERIAL CH340 (COM5)"
                     ' gives "COM5".
                     valueString = "COM" & Split(valueStringList(UBound(valueStringList)), ")")(0)
