@@ -58,7 +58,7 @@ Module SLN_G
         ' Byte 2 holds the frame length; XOR runs over bytes 1 to length−3, skipping byte 0. E.g.
         ' length 8 XORs bytes 1–5; a length below 4 returns 0.
         For i = 1 To (SLN_ComSndByte(2) - 3)
-            CRC = CByte(CRC Xor SLN_ComSndByte(i))
+            CRC = CRC Xor SLN_ComSndByte(i)
         Next
 
         SLN_Com_Crc8 = CRC
