@@ -1,5 +1,5 @@
-Imports system.management
-Imports System.globalization
+Imports System.Management
+Imports System.Globalization
 Module SLN_G
     Public SLN_ComNum As String = ""
     Public SLN_ComRevByte(0) As Byte
@@ -11,7 +11,7 @@ Module SLN_G
     ''' </summary>
     Sub GetComList()
         Dim valueStringList() As String
-        Dim searcher As Management.ManagementObjectSearcher = Nothing
+        Dim searcher As ManagementObjectSearcher = Nothing
         Dim devices As ManagementObjectCollection = Nothing
         Dim device As ManagementObject
         Dim valueString As String             '设置-->设备管理-->端口-->'Com Com1 Usb等'
